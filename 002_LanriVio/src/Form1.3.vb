@@ -3,20 +3,20 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
 #Region "Declaraciones"
-    Private cnnBDAvt As System.Data.SqlClient.SqlConnection
-    Private cnnBDAju As System.Data.SqlClient.SqlConnection
-    Private cnnBDSum As System.Data.SqlClient.SqlConnection
-    Private cnnBDCat As System.Data.SqlClient.SqlConnection
-    Private cnnBDEmp As System.Data.SqlClient.SqlConnection
+    Private cnnBDAvt As New System.Data.SqlClient.SqlConnection
+    Private cnnBDAju As New System.Data.SqlClient.SqlConnection
+    Private cnnBDSum As New System.Data.SqlClient.SqlConnection
+    Private cnnBDCat As New System.Data.SqlClient.SqlConnection
+    Private cnnBDEmp As New System.Data.SqlClient.SqlConnection
 
     Private frmConVta As frmPos_ConsultarVtas
 
     Dim strDatos As String
 
-    Dim dapAvt As System.Data.SqlClient.SqlDataAdapter
+    Dim dapAvt As New System.Data.SqlClient.SqlDataAdapter
     Dim strAvt As String
 
-    Dim dapAju As System.Data.SqlClient.SqlDataAdapter
+    Dim dapAju As New System.Data.SqlClient.SqlDataAdapter
     Dim darAju As System.Data.SqlClient.SqlDataReader
     Dim cmdAju As System.Data.SqlClient.SqlCommand
     Dim strAju As String
@@ -102,7 +102,7 @@ Partial Public Class Form1
     Dim strDirUti As String
 #End Region
 #Region "Declaraciones0"
-    Private FuncCls As EncDecMD5
+    Private FuncCls As New EncDecMD5
     Private strNomSvr As String
     Dim objStreamReader As System.IO.StreamReader
     Dim objDesencriptado As Object

@@ -8,16 +8,16 @@ Partial Public Class Form1
 
 #End Region
 
-    Private cnnBDAvt2 As System.Data.SqlClient.SqlConnection
+    Private cnnBDAvt2 As New System.Data.SqlClient.SqlConnection
 
-    Dim dapCdx As SqlDataAdapter 'Para tomar los datos de la instruccion Select
+    Dim dapCdx As New SqlDataAdapter 'Para tomar los datos de la instruccion Select
     Dim dasCdx As DataSet 'Para almacenar los datos a que haga referencia la consulta de cadComLisCar
-    Dim cmdCdx As SqlCommand 'Este objeto se utiliza para la ejecucion de la instruccion Select 
+    Dim cmdCdx As New SqlCommand 'Este objeto se utiliza para la ejecucion de la instruccion Select 
     Dim datCdx As DataTable
 
-    Dim dapCdx2 As SqlDataAdapter 'Para tomar los datos de la instruccion Select
+    Dim dapCdx2 As New SqlDataAdapter 'Para tomar los datos de la instruccion Select
     Dim dasCdx2 As DataSet 'Para almacenar los datos a que haga referencia la consulta de cadComLisCar
-    Dim cmdCdx2 As SqlCommand 'Este objeto se utiliza para la ejecucion de la instruccion Select 
+    Dim cmdCdx2 As New SqlCommand 'Este objeto se utiliza para la ejecucion de la instruccion Select 
     Dim datCdx2 As DataTable
 
     '   Registros

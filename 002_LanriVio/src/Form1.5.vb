@@ -3,22 +3,22 @@ Imports System.Data.SqlClient
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private cnnBDImp As System.Data.SqlClient.SqlConnection
-    Private cnnBDCli As System.Data.SqlClient.SqlConnection
+    Private cnnBDImp As New System.Data.SqlClient.SqlConnection
+    Private cnnBDCli As New System.Data.SqlClient.SqlConnection
 
 #Region " Variables "
 
-    Dim dapEmp As System.Data.SqlClient.SqlDataAdapter
+    Dim dapEmp As New System.Data.SqlClient.SqlDataAdapter
     Dim darEmp As System.Data.SqlClient.SqlDataReader
     Dim cmdEmp As System.Data.SqlClient.SqlCommand
     Dim strEmp As String
 
-    Dim dapCli As System.Data.SqlClient.SqlDataAdapter
+    Dim dapCli As New System.Data.SqlClient.SqlDataAdapter
     Dim darCli As System.Data.SqlClient.SqlDataReader
     Dim cmdCli As System.Data.SqlClient.SqlCommand
     Dim strCli As String
 
-    Dim dapNomAvt As System.Data.SqlClient.SqlDataAdapter
+    Dim dapNomAvt As New System.Data.SqlClient.SqlDataAdapter
     Dim strNomAvt As String
 
     Dim strPosb As String

@@ -11,10 +11,10 @@ Partial Public Class Form1
     '*****************************************************************************
     '************************ CATALOGO DE PRODUCTOS *******************************
     '*****************************************************************************
-    Dim dapCat As SqlDataAdapter
+    Dim dapCat As New SqlDataAdapter
     Dim cmdCat As SqlCommand
     Dim darCat As SqlDataReader
-    Dim dasCat As DataSet
+    Dim dasCat As New DataSet
     Dim strCat As String
 
     '*****************************************************************************
@@ -25,12 +25,12 @@ Partial Public Class Form1
     '************************ ENCABEZADO DE NOMINA*******************************
     '*****************************************************************************
     Dim cmdImp As SqlCommand
-    Dim dapImp As SqlDataAdapter
+    Dim dapImp As New SqlDataAdapter
     Dim DarImp As SqlDataReader
     Dim strImp As String
 
 
-    Dim dapNomEys As SqlDataAdapter
+    Dim dapNomEys As New SqlDataAdapter
     Dim strNomEys As String
 
     '****************************** Variables Para PLU ********************

@@ -15,7 +15,7 @@ Partial Public Class Form1
 #End Region
 
 #Region " Declarar los objetos comunes para navegar( Cuentas ) "
-    Dim dapCta As SqlDataAdapter
+    Dim dapCta As New SqlDataAdapter
     Dim dasCta As DataSet
     Dim davCta As DataView
     Dim datCta As DataTable
@@ -47,10 +47,10 @@ Partial Public Class Form1
 
     'Para navegar
 
-    Dim cnnBDAut As SqlConnection
+    Dim cnnBDAut As New SqlConnection
     Dim strCnnBDAut As String
-    Dim dapLic As SqlDataAdapter
-    Dim cmdLic As SqlCommand
+    Dim dapLic As New SqlDataAdapter
+    Dim cmdLic As New SqlCommand
     Dim darLic As SqlDataReader
     Dim strLic As String
     Dim strVerSft As String
@@ -536,6 +536,41 @@ Partial Public Class Form1
             cnnBDAut.Close()
             cnnBDAut.Dispose()
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Runs the command that the caller left in one of the adapters (its text is strDatos) on the
+    ''' connection the caller gave it, which is open.
+    ''' </summary>
+    Private Sub Actualiza_datos2(Optional ByVal bolAbrir As Boolean = False)
+        Dim dap As SqlDataAdapter
+        Dim cmd As SqlCommand
+        For Each dap In New SqlDataAdapter() {dapAvt, dapEmp, dapCli, dapNomAvt, dapNomEys}
+            For Each cmd In New SqlCommand() {dap.InsertCommand, dap.UpdateCommand}
+                If Not cmd Is Nothing AndAlso cmd.CommandText = strDatos Then
+                    dap.InsertCommand = Nothing
+                    dap.UpdateCommand = Nothing
+                    If bolAbrir Then
+                        cmd.Connection.ConnectionString = modstrcnnBDAvt
+                        cmd.Connection.Open()
+                    End If
+                    Try
+                        cmd.ExecuteNonQuery()
+                    Finally
+                        If bolAbrir Then cmd.Connection.Close()
+                    End Try
+                    Exit Sub
+                End If
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Same as Actualiza_datos2 for a caller whose connection is closed: it is opened for this
+    ''' command only.
+    ''' </summary>
+    Private Sub Actualiza_datos()
+        Actualiza_datos2(True)
     End Sub
 
     Public Structure POSB

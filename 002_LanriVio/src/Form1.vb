@@ -3,6 +3,23 @@ Partial Public Class Form1
 
 #Region " Windows Form Designer generated code "
 
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents btnSup As System.Windows.Forms.Button
+    Friend WithEvents btnCat As System.Windows.Forms.Button
+    Friend WithEvents btnSub As System.Windows.Forms.Button
+    Friend WithEvents btnPlu As System.Windows.Forms.Button
+    Friend WithEvents btnPluPos As System.Windows.Forms.Button
+    Friend WithEvents btnAltMovImp As System.Windows.Forms.Button
+    Friend WithEvents btnAltMovUni As System.Windows.Forms.Button
+
     ''' <summary>
     ''' WithEvents lets Handles clauses attach to these fields; assigning another control to a field
     ''' moves its handlers to the new instance and drops them from the old one.

@@ -1,0 +1,3 @@
+Public Class frmPos_ConsultarVtas
+    Inherits System.Windows.Forms.Form
+End Class
