@@ -36,7 +36,7 @@ Public Class Form1
   Dim windir As String
 
   Dim InstalaLicencia As New claseInstalaLicencia
-  Dim RegSvr As New RegistroServer
+  Dim RegSvr As New RegistroServidor
   Dim claLicMacAdr As New claseMacAdr
   Dim claLicMacAdrVista As New claseMacAdrVista
   Dim strRegistroLicencia As RegistroLicencia
