@@ -538,8 +538,7 @@ Partial Public Class Form1
             Catch ex As Exception
                 strLinea = ""
             End Try
-            strPlu1 = Mid(strLinea, 31, 5)
-            strPlu = strPlu1
+            strPlu = Mid(strLinea, 31, 5)
             Leer_NolPLu()
             ' A line whose PLU starts with mPluCms opens a pair. Only the next non-commission line
             ' closes it, because bolCms is cleared after that single line.

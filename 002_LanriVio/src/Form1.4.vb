@@ -361,6 +361,8 @@ Partial Public Class Form1
 
         Call Grabar_Comisiones()
 
+        Call Exhibe_PlusNoAsignados()
+
         Beep()
 
         Cursor.Current = Cursors.Default

@@ -1,0 +1,84 @@
+' Actualizar Venta (btnAct) of LanriVio's Form1 from just past the licence gate: the real form, not
+' shown, in a new folder under /tmp (so the configuration is /t/Pos/CfgPos.txt), importing
+' data/order.que and data/pos-b into BDAvt through the SQL Server stand-in. BDAVT_SERVER, when
+' set, replaces "(local)" in the connection string (another port).
+Public Class Form1Tests
+
+  Const F As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+  Shared ReadOnly Bin As String = AppDomain.CurrentDomain.BaseDirectory
+
+  Shared Property Modv(ByVal n As String) As Object
+    Get
+      Return GetType(LanriVio.Form1).Assembly.GetType("LanriVio.Module1").GetField(n).GetValue(Nothing)
+    End Get
+    Set(ByVal v As Object)
+      GetType(LanriVio.Form1).Assembly.GetType("LanriVio.Module1").GetField(n).SetValue(Nothing, v)
+    End Set
+  End Property
+
+  ' Pos 05, loc 1, local server; comisionista PLUs 88xx for categories 20/21; waiter commissions
+  ' for department 0010 at 0.10 / 0.05 of the amount (table 3 off), all day.
+  Shared Function CfgPos() As String
+    Return "0510" & Space(120) & "1234567890" & "9999" & Space(25) & "88" & "0010" & "0.10 " & "0.05 " & "0" &
+      "0    " & "20" & "21" & "0" & "0000" & "2359" & "0" & "0" & "10.0 "
+  End Function
+
+  ' Imports the sales text as btnAct does, in a new folder that it returns.
+  Shared Function Importar(ByVal venta As String) As String
+    Dim d As String = Path.Combine("/tmp", "lanrivio-" & Guid.NewGuid().ToString("N"))
+    Directory.CreateDirectory(d & "/c:/pos")
+    ChDir(d)
+    File.WriteAllText(d & "/c:/pos/order.que", venta)
+    File.Copy(Path.Combine(Bin, "data", "pos-b"), d & "/c:/pos/pos-b")
+    File.Copy(Path.Combine(Bin, "SNC_Export.exe"), d & "/c:/pos/SNC_Export.exe")
+    Directory.CreateDirectory("/t/Pos")
+    File.WriteAllText("/t/Pos/CfgPos.txt", New LanriVio.EncDecMD5().EncryptPassword(CfgPos()))
+
+    Dim frm As New LanriVio.Form1
+    frm.GetType().GetField("strPF", F).SetValue(frm, d)
+    frm.GetType().GetField("strDirUti", F).SetValue(frm, Modv("modPathDirUti") & "\")
+    Dim uti As String = d & Modv("modPathDirUti").Replace("\", "/")
+    Directory.CreateDirectory(uti)
+    File.Copy(Path.Combine(Bin, "notepad.exe"), uti & "/notepad.exe")
+    frm.GetType().GetMethod("Iniciar_Configuracion", F).Invoke(frm, Nothing)
+    Dim srv As String = Environment.GetEnvironmentVariable("BDAVT_SERVER")
+    If srv <> "" Then Modv("modstrcnnBDAvt") = Modv("modstrcnnBDAvt").Replace("(local)", srv)
+    frm.GetType().GetMethod("Actualizar_Venta", F).Invoke(frm, Nothing)
+    Return d
+  End Function
+
+  Shared Function Valor(ByVal sql As String) As Object
+    Using c As New SqlConnection(Modv("modstrcnnBDAvt"))
+      c.Open()
+      Return New SqlCommand(sql, c).ExecuteScalar()
+    End Using
+  End Function
+
+  <Fact> Sub ActualizarVentaImportsAccountsItemsVoidsAndCommissions()
+    Dim d As String = Importar(File.ReadAllText(Path.Combine(Bin, "data", "order.que")))
+    Assert.Equal(2, CInt(Valor("SELECT COUNT(*) FROM AvtPlu WHERE AvtPlu_Plu = '10101'")))
+    Assert.Equal(150D, CDec(Valor("SELECT SUM(AvtPlu_Imp) FROM AvtPlu WHERE AvtPlu_Plu = '10101'")))
+    Assert.Equal(225D, CDec(Valor("SELECT SUM(AvtPlu_Imp) FROM AvtPlu WHERE AvtPlu_Plu < '9'")))
+    Assert.Equal("TACOS AL PASTOR", Valor("SELECT AvtPlu_Nol FROM AvtPlu WHERE AvtPlu_Rcd = 'A0002'"))
+    Assert.Equal(175D, CDec(Valor("SELECT AvtAn9_Imp FROM AvtAn9 WHERE AvtAn9_Plu = '91101'")))
+    Assert.Equal("10202", Valor("SELECT AvtVod_Plu FROM AvtVod"))
+    Assert.Equal(25D, CDec(Valor("SELECT SUM(AvtVod_Imp) FROM AvtVod")))
+    Assert.Equal(175D, CDec(Valor("SELECT AvtCta_Car FROM AvtCta WHERE AvtCta_Cta = '000101'")))
+    Assert.Equal(50D, CDec(Valor("SELECT AvtTrf_Imp FROM AvtTrf WHERE AvtTrf_Ct2 = '000101'")))
+    Assert.Equal(50D, CDec(Valor("SELECT AvtSpl_Imp FROM AvtSpl")))
+    Assert.Equal("20250314", Valor("SELECT AvtEys_Fsa FROM AvtEys WHERE AvtEys_Num = '0007'"))
+    Assert.Equal("ANA GOMEZ", Valor("SELECT AvtEmp_Nol FROM AvtEmp WHERE AvtEmp_Cve = '0007'"))
+    Assert.Equal(5D, CDec(Valor("SELECT AvtCms_Cms FROM AvtCms WHERE AvtCms_Pl1 = '88001' AND AvtCms_Pl2 = '20101'")))
+    Assert.Equal(10D, CDec(Valor("SELECT SUM(AvtCmsMro_Cms) FROM AvtCmsMro WHERE AvtCmsMro_Pl2 = '0007'")))
+    Assert.Equal(2.5D, CDec(Valor("SELECT SUM(AvtCmsMro_Cms) FROM AvtCmsMro WHERE AvtCmsMro_Pl2 = '0008'")))
+    Assert.Equal("", File.ReadAllText(d & "/c:/pos/ErroresVenta.txt"))
+    Directory.Delete(d, True)
+  End Sub
+
+  <Fact> Sub PluMissingFromCatalogueReachesErrorList()
+    Dim d As String = Importar(File.ReadAllText(Path.Combine(Bin, "data", "order.que")).Replace("10202", "10299"))
+    Assert.Contains("Cuenta 000101:  El plu 10299 REFRESCO", File.ReadAllText(d & "/c:/pos/ErroresVenta.txt"))
+    Directory.Delete(d, True)
+  End Sub
+
+End Class
