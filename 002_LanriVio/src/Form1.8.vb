@@ -71,11 +71,11 @@ Partial Public Class Form1
     End Function
 
     ''' <summary>
-    ''' Payment lines (AvtAn9) that meet strFil.
+    ''' Payment lines (AvtAn9) that meet strFil, and the rows of strUni.
     ''' </summary>
-    Private Function Sql_An9(ByVal strFil As String) As String
+    Private Function Sql_An9(ByVal strFil As String, Optional ByVal strUni As String = "") As String
         Return "SELECT AvtAn9_Cta AS aCta, AvtAn9_Hor AS aHor, AvtAn9_Plu AS aPlu, AvtAn9_Noc AS aNoc, AvtAn9_Mea AS aMro, " & _
-            "AvtAn9_Imp AS aImp FROM AvtAn9 WHERE " & strFil & " ORDER BY 1, 2"
+            "AvtAn9_Imp AS aImp FROM AvtAn9 WHERE " & strFil & strUni & " ORDER BY 1, 2"
     End Function
 
     ''' <summary>
@@ -215,8 +215,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub btnCort_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCort.Click
-        ' Courtesies and discounts are the 94xxx payment lines (the adjustments Leer_Ajuste looks for).
-        Mostrar(16, Consultar(Sql_An9("LEFT(AvtAn9_Plu,2) = '94'")))
+        ' Courtesies are the 94xxx payment lines (the adjustments Leer_Ajuste looks for); discounts, the items' AvtPlu_Des.
+        Mostrar(16, Consultar(Sql_An9("LEFT(AvtAn9_Plu,2) = '94'", " UNION ALL SELECT AvtPlu_Cta, AvtPlu_Hor, AvtPlu_Plu, AvtPlu_Noc, " & _
+            "AvtPlu_Mea, AvtPlu_Des FROM AvtPlu WHERE AvtPlu_Des <> 0")))
     End Sub
 
     Private Sub btnCtasTransf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCtasTransf.Click

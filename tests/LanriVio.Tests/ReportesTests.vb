@@ -9,8 +9,8 @@ Public Class ReportesTests
   Shared ReadOnly Cnn As String = If(Environment.GetEnvironmentVariable("BDAVT"), "Data Source=127.0.0.1,1433;User ID=sa;Password=x;Initial Catalog=BDAvt")
 
   ' The day's sale: two accounts (000001 cashier 0009, 000002 cashier 0008), their items,
-  ' payments (91 cash, 92 card, 93 tip, 94 courtesy, 95 sale types), a void, a transfer, a split
-  ' and commissions.
+  ' payments (91 cash, 92 card, 93 tip, 94 courtesy, 95 sale types), a discount, a void, a transfer,
+  ' a split and commissions.
   Shared Sub New()
     Using c As New SqlClient.SqlConnection(Cnn)
       c.Open()
@@ -21,7 +21,7 @@ Public Class ReportesTests
 INSERT INTO AvtEmp VALUES ('0001','ANA LOPEZ','ANA','0'), ('0002','BETO RUIZ','BETO','0'), ('0009','CAJERA UNO','CAJ','0');
 INSERT INTO AvtPlu VALUES
  ('11001','1305','20240105','05','000001','1','2','','TACO',2,100,0,'0001','0001','1','',0,'A0001','A0000','TACO PASTOR',''),
- ('11002','1310','20240105','05','000001','1','1','','TACO',1,50,0,'0001','0002','1','',0,'A0002','A0000','TACO SUADERO',''),
+ ('11002','1310','20240105','05','000001','1','1','','TACO',1,50,5,'0001','0002','1','',0,'A0002','A0000','TACO SUADERO',''),
  ('21001','1405','20240105','06','000002','1','3','','REFRESCO',3,90,0,'0002','0002','2','',0,'A0004','A0003','REFRESCO',''),
  ('21002','1410','20240105','06','000002','1','1','','AGUA',1,0,0,'0002','0002','2','',0,'A0005','A0003','AGUA',''),
  ('91101','1320','20240105','05','000001','1','1','','EFECTIVO',1,150,0,'0001','0009','1','',0,'A0010','A0000','EFECTIVO',''),
@@ -167,7 +167,7 @@ INSERT INTO AvtCmsMro VALUES ('11001','TACO','TACO PASTOR','0001','ANA','ANA LOP
     Filas(s, "000001 | 1306 | 11001 | TACO PASTOR | 1.000 | 50.00 | 0001 | 0001 | 0003 | 2")
     s = Imprimir(fo, "btnCort")
     Assert.Contains("Titulo: CORTESIAS  Y  DESCUENTOS", s)
-    Filas(s, "000002 | 1422 | 94001 | CORTESIA | 0002 | 10.00")
+    Filas(s, "000001 | 1310 | 11002 | TACO | 0001 | 5.00", "000002 | 1422 | 94001 | CORTESIA | 0002 | 10.00")
   End Sub
 
   <Fact> Sub TransferenciasYDivididos()
