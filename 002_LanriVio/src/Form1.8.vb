@@ -221,8 +221,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub btnCtasTransf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCtasTransf.Click
-        Mostrar(17, Consultar("SELECT AvtPlt_Cta AS aCta, AvtPlt_Ct2 AS aCt2, AvtPlt_Hor AS aHor, AvtPlt_Plu AS aPlu, AvtPlt_Can AS aCan, " & _
-            "AvtPlt_Imp AS aImp, AvtPlt_Mea AS aMea, AvtPlt_Meo AS aMeo FROM AvtPlt ORDER BY 1, 3"))
+        Mostrar(17, Consultar("SELECT AvtTrf_Cta AS aCta, AvtTrf_Ct2 AS aCt2, AvtTrf_Hor AS aHor, AvtTrf_Mea AS aMea, AvtTrf_Meo AS aMeo, " & _
+            "AvtTrf_Imp AS aImp FROM AvtTrf ORDER BY 1"))
     End Sub
 
     Private Sub btnPlusDivididos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlusDivididos.Click

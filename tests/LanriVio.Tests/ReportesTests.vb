@@ -1,12 +1,15 @@
 ' The report buttons of 002's Form1 run from just past the licence gate: the real form, not
 ' shown (Form1_Load is never raised), the configuration set as Leer_CfgPos leaves it, the report
 ' printed (mExhImp "0") to a file through the Crystal stand-in, InputBox answered by a timer.
-' BDAvt is reached through the SQL Server stand-in (connection string in $BDAVT, else db.sh's).
+' BDAvt is reached through the SQL Server stand-in at $BDAVT_SERVER, else (local).
+' The program's state is shared (Module1, BDAvt): the test classes run one after the other.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class ReportesTests
 
   Const F As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
   Shared ReadOnly Imp As String = Path.Combine(Path.GetTempPath(), "lanrivio-rep.txt")
-  Shared ReadOnly Cnn As String = If(Environment.GetEnvironmentVariable("BDAVT"), "Data Source=127.0.0.1,1433;User ID=sa;Password=x;Initial Catalog=BDAvt")
+  Shared ReadOnly Cnn As String = "Data Source=" & If(Environment.GetEnvironmentVariable("BDAVT_SERVER"), "(local)") & ";User ID=sa;Password=x;Initial Catalog=BDAvt"
 
   ' The day's sale: two accounts (000001 cashier 0009, 000002 cashier 0008), their items,
   ' payments (91 cash, 92 card, 93 tip, 94 courtesy, 95 sale types), a discount, a void, a transfer,
@@ -14,7 +17,7 @@ Public Class ReportesTests
   Shared Sub New()
     Using c As New SqlClient.SqlConnection(Cnn)
       c.Open()
-      For Each t As String In {"AvtEmp", "AvtPlu", "AvtCta", "AvtAn9", "AvtVod", "AvtPlt", "AvtSpl", "AvtCms", "AvtCmsMro"}
+      For Each t As String In {"AvtEmp", "AvtPlu", "AvtCta", "AvtAn9", "AvtVod", "AvtTrf", "AvtSpl", "AvtCms", "AvtCmsMro"}
         Call New SqlClient.SqlCommand("DELETE FROM " & t, c).ExecuteNonQuery()
       Next
       Call New SqlClient.SqlCommand("
@@ -40,7 +43,7 @@ INSERT INTO AvtAn9 VALUES
  ('000002','1422','94001','CORTESIA',10,'0002','0008','A0003','A0015','2',''),
  ('000002','1423','95002','LLEVAR',90,'0002','0008','A0003','A0017','2','');
 INSERT INTO AvtVod VALUES ('11001','1306','20240105','05','000001','1','1','V','TACO',1,50,0,'0001','0001','1','0003',0,'A0020','A0000','TACO PASTOR','','2');
-INSERT INTO AvtPlt VALUES ('21001','1405','20240105','06','000003','000002','0002','0002','1','3',3,90,'2','A0004','A0003');
+INSERT INTO AvtTrf VALUES ('1240','20240105','05','000003','1',1,'MESA 3','0002','0002','',40,0,0,0,'','','0008','','1','','A0050','','A','000002',40);
 INSERT INTO AvtSpl VALUES ('11002','1310','20240105','05','000001','1','1','','TACO',0.5,25,0,'0001','0002','1','',0,'A0030','A0000','TACO SUADERO','','2');
 INSERT INTO AvtCms VALUES ('88001','JUAN','JUAN VENDEDOR','21001','REFRESCO','REFRESCO',3,90,5,'000002','06','20240105','1405','1');
 INSERT INTO AvtCmsMro VALUES ('11001','TACO','TACO PASTOR','0001','ANA','ANA LOPEZ',2,100,4,'000001','05','20240105','1305','1',0,'A0000');", c).ExecuteNonQuery()
@@ -174,7 +177,7 @@ INSERT INTO AvtCmsMro VALUES ('11001','TACO','TACO PASTOR','0001','ANA','ANA LOP
     Dim fo = NewForm()
     Dim s = Imprimir(fo, "btnCtasTransf")
     Assert.Contains("Titulo: TRANSFERENCIA DE CUENTAS", s)
-    Filas(s, "000003 | 000002 | 1405 | 21001 | 3.000 | 90.00 | 0002 | 0002")
+    Filas(s, "000003 | 000002 | 1240 | 0002 | 0002 | 40.00")
     s = Imprimir(fo, "btnPlusDivididos")
     Assert.Contains("Titulo: PLUS  DIVIDIDOS", s)
     Filas(s, "000001 | 1310 | 11002 | TACO SUADERO | 0.500 | 25.00 | 0001 | 0002 | 2")
