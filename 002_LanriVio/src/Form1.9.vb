@@ -80,6 +80,7 @@ Partial Public Class Form1
         sbaPrincipal.Panels(3).Text = modLicPc
         lblPos.Text = modPos
         lblLoc.Text = modLoc
+        chkZro.Checked = mExhZro = "1"
 
         ' The import walks the hidden grids by CurrentRowIndex, which Mono's DataGrid refuses
         ' until the grid has a window handle (a hidden control gets none by itself).

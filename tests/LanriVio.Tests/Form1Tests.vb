@@ -6,6 +6,7 @@ Public Class Form1Tests
 
   Const F As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
   Shared ReadOnly Bin As String = AppDomain.CurrentDomain.BaseDirectory
+  Friend Shared ReadOnly Venta As String = File.ReadAllText(Path.Combine(Bin, "data", "order.que"))
 
   Shared Property Modv(ByVal n As String) As Object
     Get
@@ -16,10 +17,11 @@ Public Class Form1Tests
     End Set
   End Property
 
-  ' Pos 05, loc 1, local server; comisionista PLUs 88xx for categories 20/21; waiter commissions
-  ' for department 0010 at 0.10 / 0.05 of the amount (table 3 off), all day.
+  ' Pos 05, loc 1, local server; exchange rate 18; sale types 95001 dining room, 95002 take away;
+  ' comisionista PLUs 88xx for categories 20/21; waiter commissions for department 0010 at
+  ' 0.10 / 0.05 of the amount (table 3 off), all day.
   Shared Function CfgPos() As String
-    Return "0510" & Space(120) & "1234567890" & "9999" & Space(25) & "88" & "0010" & "0.10 " & "0.05 " & "0" &
+    Return "0510" & Space(120) & "1234567890" & "18  " & "95001" & "95002" & Space(15) & "88" & "0010" & "0.10 " & "0.05 " & "0" &
       "0    " & "20" & "21" & "0" & "0000" & "2359" & "0" & "0" & "10.0 "
   End Function
 
@@ -55,12 +57,12 @@ Public Class Form1Tests
   End Function
 
   <Fact> Sub ActualizarVentaImportsAccountsItemsVoidsAndCommissions()
-    Dim d As String = Importar(File.ReadAllText(Path.Combine(Bin, "data", "order.que")))
+    Dim d As String = Importar(Venta)
     Assert.Equal(3, CInt(Valor("SELECT COUNT(*) FROM AvtPlu WHERE AvtPlu_Plu = '10101'")))
     Assert.Equal(180D, CDec(Valor("SELECT SUM(AvtPlu_Imp) FROM AvtPlu WHERE AvtPlu_Plu = '10101'")))
-    Assert.Equal(255D, CDec(Valor("SELECT SUM(AvtPlu_Imp) FROM AvtPlu WHERE AvtPlu_Plu < '9'")))
+    Assert.Equal(350D, CDec(Valor("SELECT SUM(AvtPlu_Imp) FROM AvtPlu WHERE AvtPlu_Plu < '9'")))
     Assert.Equal("TACOS AL PASTOR", Valor("SELECT AvtPlu_Nol FROM AvtPlu WHERE AvtPlu_Rcd = 'A0002'"))
-    Assert.Equal(175D, CDec(Valor("SELECT AvtAn9_Imp FROM AvtAn9 WHERE AvtAn9_Plu = '91101'")))
+    Assert.Equal(224D, CDec(Valor("SELECT SUM(AvtAn9_Imp) FROM AvtAn9 WHERE AvtAn9_Plu = '91101'")))
     Assert.Equal("10202", Valor("SELECT AvtVod_Plu FROM AvtVod"))
     Assert.Equal(25D, CDec(Valor("SELECT SUM(AvtVod_Imp) FROM AvtVod")))
     Assert.Equal(175D, CDec(Valor("SELECT AvtCta_Car FROM AvtCta WHERE AvtCta_Cta = '000101'")))
@@ -77,7 +79,7 @@ Public Class Form1Tests
   End Sub
 
   <Fact> Sub PluMissingFromCatalogueReachesErrorList()
-    Dim d As String = Importar(File.ReadAllText(Path.Combine(Bin, "data", "order.que")).Replace("10202", "10299"))
+    Dim d As String = Importar(Venta.Replace("10202", "10299"))
     Assert.Contains("Cuenta 000101:  El plu 10299 REFRESCO", File.ReadAllText(d & "/c:/pos/ErroresVenta.txt"))
     Directory.Delete(d, True)
   End Sub
