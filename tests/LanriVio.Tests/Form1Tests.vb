@@ -84,4 +84,28 @@ Public Class Form1Tests
     Directory.Delete(d, True)
   End Sub
 
+  ' A statement the server refuses (a line longer than AvtOr1_Lin) reaches Grabar_Or1's error box.
+  <Fact> Sub FailingStatementReachesItsErrorMessage()
+    Dim frm As New LanriVio.Form1, titulos As New List(Of String)
+    Modv("modstrcnnBDAvt") = "Data Source=" & If(Environment.GetEnvironmentVariable("BDAVT_SERVER"), "(local)") & ";User ID=sa;Initial Catalog=BDAvt"
+    Dim cnn As SqlConnection = frm.GetType().GetField("cnnBDAvt", F).GetValue(frm)
+    cnn.ConnectionString = Modv("modstrcnnBDAvt")
+    cnn.Open()
+    frm.GetType().GetField("strRcd", F).SetValue(frm, "Z9999")
+    frm.GetType().GetField("strLinea", F).SetValue(frm, StrDup(600, "X"))
+    Dim t As New Timer With {.Interval = 100}
+    AddHandler t.Tick, Sub()
+                         For Each d As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                           titulos.Add(d.Text)
+                           d.Close()
+                         Next
+                       End Sub
+    t.Start()
+    frm.GetType().GetMethod("Grabar_Or1", F).Invoke(frm, Nothing)
+    t.Stop()
+    cnn.Close()
+    Assert.Equal({"Error"}, titulos.ToArray())
+    Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM AvtOr1 WHERE AvtOr1_Rcd = 'Z9999'")))
+  End Sub
+
 End Class

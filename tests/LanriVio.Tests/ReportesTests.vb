@@ -89,6 +89,28 @@ Public Class ReportesTests
     Filas(Imprimir(fo, "btnPlu"), "10101 | TACOS AL PASTOR | 5.000 | 180.00", "10202 | REFRESCO | 3.000 | 75.00", "20101 | TEQUILA | 2.000 | 95.00", "88001 | COMISION GUIA | 1.000 | 0.00")
   End Sub
 
+  <Fact> Sub EnPantallaElVisorMuestraElReporte()
+    Dim fo = NewForm()
+    Dim txt As String = Nothing
+    Dim t As New Timer With {.Interval = 100}
+    AddHandler t.Tick, Sub()
+                         For Each d As frmPos_ImpReportes In Application.OpenForms.OfType(Of frmPos_ImpReportes).ToArray()
+                           txt = Mbr(d, "CrystalReportViewer1").Controls(0).Text
+                           d.Close()
+                         Next
+                       End Sub
+    Form1Tests.Modv("mExhImp") = "1"
+    t.Start()
+    Try
+      Assert.Equal("", Imprimir(fo, "btnSup"))
+    Finally
+      t.Stop()
+      Form1Tests.Modv("mExhImp") = "0"
+    End Try
+    Assert.Contains("Titulo: VENTAS POR SUPERCATEGORIA", txt)
+    Filas(txt, "1 | 8.000 | 255.00", "2 | 2.000 | 95.00")
+  End Sub
+
   <Fact> Sub VentasPorMesero()
     Dim fo = NewForm()
     Dim s = Imprimir(fo, "btnMroAbr")
