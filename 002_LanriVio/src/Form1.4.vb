@@ -298,8 +298,8 @@ Partial Public Class Form1
                 davCdx = New DataView
                 davCdx = dasCdx.Tables("tabCdx").DefaultView
                 grdCdx.DataSource = davCdx
-                '
-                If grdCdx.CurrentRowIndex <> -1 Then
+                ' By Count: Mono's grid gives an empty list row 0, and moving there adds a blank row.
+                If davCdx.Count > 0 Then
                     grdCdx.CurrentRowIndex = davCdx.Count - 1
                     grdCdx.Select(grdCdx.CurrentRowIndex)
                 End If

@@ -146,7 +146,10 @@ Partial Public Class Form1
         End While
         FileClose(1)
 
-        ' The sales file, line by line.
+        ' The sales file, line by line. Opened for Append first, as pos-b is opened Random, so a
+        ' sales file that the copy did not bring is an empty one for this and the later reads.
+        FileOpen(4, strPathPos & "\" & strOrder1, OpenMode.Append)
+        FileClose(4)
         cnnBDCat.ConnectionString = modstrcnnBDAvt
         cnnBDCat.Open()
         intLin = System.IO.File.ReadAllLines(strPathPos & "\" & strOrder1).Length

@@ -25,12 +25,12 @@ Public Class Form1Tests
       "0    " & "20" & "21" & "0" & "0000" & "2359" & "0" & "0" & "10.0 "
   End Function
 
-  ' Imports the sales text as btnAct does, in a new folder that it returns.
+  ' Imports the sales text as btnAct does (Nothing: no order.que), in a new folder that it returns.
   Shared Function Importar(ByVal venta As String) As String
     Dim d As String = Path.Combine("/tmp", "lanrivio-" & Guid.NewGuid().ToString("N"))
     Directory.CreateDirectory(d & "/c:/pos")
     ChDir(d)
-    File.WriteAllText(d & "/c:/pos/order.que", venta)
+    If venta IsNot Nothing Then File.WriteAllText(d & "/c:/pos/order.que", venta)
     File.Copy(Path.Combine(Bin, "data", "pos-b"), d & "/c:/pos/pos-b")
     File.Copy(Path.Combine(Bin, "SNC_Export.exe"), d & "/c:/pos/SNC_Export.exe")
     Directory.CreateDirectory("/t/Pos")
@@ -54,6 +54,22 @@ Public Class Form1Tests
       c.Open()
       Return New SqlCommand(sql, c).ExecuteScalar()
     End Using
+  End Function
+
+  ' Runs accion, closing each window it opens; their titles.
+  Shared Function Dialogos(ByVal accion As Action) As String()
+    Dim titulos As New List(Of String)
+    Dim t As New Timer With {.Interval = 100}
+    AddHandler t.Tick, Sub()
+                         For Each d As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                           titulos.Add(d.Text)
+                           d.Close()
+                         Next
+                       End Sub
+    t.Start()
+    accion()
+    t.Stop()
+    Return titulos.ToArray()
   End Function
 
   <Fact> Sub ActualizarVentaImportsAccountsItemsVoidsAndCommissions()
@@ -84,27 +100,26 @@ Public Class Form1Tests
     Directory.Delete(d, True)
   End Sub
 
+  ' No order.que: the copy error is the only message, and the import reads no sale.
+  <Fact> Sub ActualizarVentaWithoutSalesFileShowsCopyErrorOnly()
+    Dim dir As String = Nothing
+    Assert.Equal({"Error"}, Dialogos(Sub() dir = Importar(Nothing)))
+    Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM AvtPlu")))
+    Directory.Delete(dir, True)
+  End Sub
+
   ' A statement the server refuses (a line longer than AvtOr1_Lin) reaches Grabar_Or1's error box.
   <Fact> Sub FailingStatementReachesItsErrorMessage()
-    Dim frm As New LanriVio.Form1, titulos As New List(Of String)
+    Dim frm As New LanriVio.Form1
     Modv("modstrcnnBDAvt") = "Data Source=" & If(Environment.GetEnvironmentVariable("BDAVT_SERVER"), "(local)") & ";User ID=sa;Initial Catalog=BDAvt"
     Dim cnn As SqlConnection = frm.GetType().GetField("cnnBDAvt", F).GetValue(frm)
     cnn.ConnectionString = Modv("modstrcnnBDAvt")
     cnn.Open()
     frm.GetType().GetField("strRcd", F).SetValue(frm, "Z9999")
     frm.GetType().GetField("strLinea", F).SetValue(frm, StrDup(600, "X"))
-    Dim t As New Timer With {.Interval = 100}
-    AddHandler t.Tick, Sub()
-                         For Each d As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                           titulos.Add(d.Text)
-                           d.Close()
-                         Next
-                       End Sub
-    t.Start()
-    frm.GetType().GetMethod("Grabar_Or1", F).Invoke(frm, Nothing)
-    t.Stop()
+    Dim titulos As String() = Dialogos(Sub() frm.GetType().GetMethod("Grabar_Or1", F).Invoke(frm, Nothing))
     cnn.Close()
-    Assert.Equal({"Error"}, titulos.ToArray())
+    Assert.Equal({"Error"}, titulos)
     Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM AvtOr1 WHERE AvtOr1_Rcd = 'Z9999'")))
   End Sub
 
