@@ -393,7 +393,7 @@ Public Class Form1
 
   Private Sub btnGrabar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGrabar.Click
 
-    If ctxtPswAct.Text.Trim <> "" Then
+    If ctxtPswAct.Text.Trim <> "" Or ctxtPswNue.Text.Trim <> "" Then
 
       If ctxtPswAct.Text = modPsw Then
         If ctxtPswNue.Text = ctxtPswCnf.Text Then
@@ -418,9 +418,8 @@ Public Class Form1
 
     Try
       strArch = Mid(CurDir(), 1, 2) + "\Pos\CfgPos.txt"
-      objStreamWriter = My.Computer.FileSystem.OpenTextFileWriter(strArch, False)
       modPos = StrDup(2 - Len(ctxtPos.Text.Trim), "0") + ctxtPos.Text.Trim
-      modLoc = ctxtLoc.Text
+      modLoc = ctxtLoc.Text.Trim + StrDup(1 - Len(ctxtLoc.Text.Trim), " ")
       If chkImp.Checked Then
         mExhImp = "1"
       Else
@@ -450,6 +449,8 @@ Public Class Form1
       Else
         mFilPorCaj = "0"
       End If
+      chkAju_CheckedChanged(Nothing, Nothing)
+      chkTab3_CheckedChanged(Nothing, Nothing)
 
       strLinea = ""
       strLinea = strLinea + modPos
@@ -505,12 +506,14 @@ Public Class Form1
 
 
       objEncriptado = FuncCls.EncryptPassword(strLinea)
+      objStreamWriter = My.Computer.FileSystem.OpenTextFileWriter(strArch, False)
       objStreamWriter.WriteLine(objEncriptado.ToString)
 
       objStreamWriter.Close()
 
     Catch ex As Exception
-      objStreamWriter.Close()
+      If Not objStreamWriter Is Nothing Then objStreamWriter.Close()
+      MessageBox.Show("No se grabó la configuración: " + ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Try
     Beep()
     Me.Close()

@@ -71,6 +71,10 @@ Public Class Form1Tests
   <Fact> Sub GrabarRefusesWrongOrUnconfirmedPassword()
     File.Delete(Cfg)
     Dim f As Form1 = NewForm()
+    Mbr(f, "ctxtPswNue").Text = "nueva"
+    Mbr(f, "ctxtPswCnf").Text = "nueva"
+    Run(f, "btnGrabar_Click", Nothing, EventArgs.Empty)
+    Assert.Equal("Contraseña incorrecta...", Mbr(f, "ErrorProv").GetError(Mbr(f, "ctxtPswAct")))
     Mbr(f, "ctxtPswAct").Text = "equivocada"
     Run(f, "btnGrabar_Click", Nothing, EventArgs.Empty)
     Assert.Equal("Contraseña incorrecta...", Mbr(f, "ErrorProv").GetError(Mbr(f, "ctxtPswAct")))
@@ -80,6 +84,26 @@ Public Class Form1Tests
     Run(f, "btnGrabar_Click", Nothing, EventArgs.Empty)
     Assert.Equal("Las contraseñas son diferentes...", Mbr(f, "ErrorProv").GetError(Mbr(f, "ctxtPswCnf")))
     Assert.False(File.Exists(Cfg))
+  End Sub
+
+  ' A first configuration (location blank, checks never clicked) keeps the columns; a value wider
+  ' than its column is reported and leaves the file as it was.
+  <Fact> Sub GrabarKeepsColumnsAndOldFileOnTooWideValue()
+    File.Delete(Cfg)
+    Modv("mAju") = Nothing
+    Dim f As Form1 = NewForm()
+    Mbr(f, "txtHor1").Text = "0800"
+    Mbr(f, "txtPorPro").Text = "10.00"
+    Run(f, "btnGrabar_Click", Nothing, EventArgs.Empty)
+    Dim g As Form1 = NewForm()
+    Run(g, "Leer_CfgPos")
+    Assert.Equal("0800", Mbr(g, "txtHor1").Text)
+    Assert.Equal("10.00", Mbr(g, "txtPorPro").Text)
+    Dim antes As String = File.ReadAllText(Cfg)
+    Mbr(g, "txtCms1").Text = "100"
+    Run(g, "txtCms1_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+    Assert.Equal({"Error"}, Dialogos(Sub() Run(g, "btnGrabar_Click", Nothing, EventArgs.Empty)))
+    Assert.Equal(antes, File.ReadAllText(Cfg))
   End Sub
 
   <Fact> Sub PasswordDialogOutcomes()

@@ -56,22 +56,6 @@ Public Class Form1Tests
     End Using
   End Function
 
-  ' Runs accion, closing each window it opens; their titles.
-  Shared Function Dialogos(ByVal accion As Action) As String()
-    Dim titulos As New List(Of String)
-    Dim t As New Timer With {.Interval = 100}
-    AddHandler t.Tick, Sub()
-                         For Each d As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                           titulos.Add(d.Text)
-                           d.Close()
-                         Next
-                       End Sub
-    t.Start()
-    accion()
-    t.Stop()
-    Return titulos.ToArray()
-  End Function
-
   <Fact> Sub ActualizarVentaImportsAccountsItemsVoidsAndCommissions()
     Dim d As String = Importar(Venta)
     Assert.Equal(3, CInt(Valor("SELECT COUNT(*) FROM AvtPlu WHERE AvtPlu_Plu = '10101'")))
