@@ -57,6 +57,7 @@ Partial Public Class Form1
         Me.grdCdx = New System.Windows.Forms.DataGrid()
         Me.DataGridTableStyle1 = New System.Windows.Forms.DataGridTableStyle()
         Me.grdCdx2 = New System.Windows.Forms.DataGrid()
+        Me.DataGridTableStyle2 = New System.Windows.Forms.DataGridTableStyle()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
         Me.GroupBox1.SuspendLayout()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -637,8 +638,13 @@ Partial Public Class Form1
         Me.grdCdx2.Name = "grdCdx2"
         Me.grdCdx2.Size = New System.Drawing.Size(13, 10)
         Me.grdCdx2.TabIndex = 139
-        Me.grdCdx2.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle1})
+        Me.grdCdx2.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.DataGridTableStyle2})
         Me.grdCdx2.Visible = False
+        '
+        'DataGridTableStyle2
+        '
+        Me.DataGridTableStyle2.MappingName = "TabCdx2"
+        Me.DataGridTableStyle2.ReadOnly = True
         '
         'GroupBox2
         '

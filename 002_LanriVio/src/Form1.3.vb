@@ -253,6 +253,7 @@ Partial Public Class Form1
             ' whatever it held before.
             modPsw = "1234567890"
             bolError = True
+            If Not objStreamReader Is Nothing Then objStreamReader.Close()
         End Try
     End Sub
 #End Region
@@ -495,7 +496,7 @@ Partial Public Class Form1
         Finally
             cmdAju.Dispose()
             dapAju.Dispose()
-            darAju.Close()
+            If Not darAju Is Nothing Then darAju.Close()
         End Try
     End Sub
 #End Region
@@ -530,114 +531,117 @@ Partial Public Class Form1
 
         intMax = davCdx.Count
         Parametros_ProgressBar()
-        For intI = 1 To davCdx.Count - 1
-            PBar1.PerformStep()
-            grdCdx.CurrentRowIndex = intI
-            Try
-                strLinea = davCdx.Item(grdCdx.CurrentRowIndex).Item("aLin")
-            Catch ex As Exception
-                strLinea = ""
-            End Try
-            strPlu = Mid(strLinea, 31, 5)
-            Leer_NolPLu()
-            ' A line whose PLU starts with mPluCms opens a pair. Only the next non-commission line
-            ' closes it, because bolCms is cleared after that single line.
-            If Mid(strLinea, 31, 2) = mPluCms Then
-                ' With "V" in column 30 the line does not open a pair, but the X fields below are
-                ' still taken from it, with decCan and decImp left from an earlier line.
-                If Not Mid(strLinea, 30, 1) = "V" Then
-                    bolCms = True
-                    strPlu1 = Mid(strLinea, 31, 5)
-                    strPlu = strPlu1
-                    Leer_NolPLu()
-                    decCms = decPreTem
-                    strNoc1 = strNocPlu
-                    strNol1 = strnolPlu
-                    strNoc = Mid(strLinea, 37, 8)
-                    strHor = Mid(strLinea, 5, 4)
-                    strFec = Mid(strLinea, 10, 6)
-                    ' strFec is month (1-2), day (3-4) and two-digit year (5-6). The century comes
-                    ' from the first two characters of modAno.
-                    datFec = DateSerial(CInt(Mid(modAno, 1, 2) & Mid(strFec, 5, 2)), CInt(Mid(strFec, 1, 2)), CInt(Mid(strFec, 3, 2)))
-                    strFecG = Format(datFec.Date, "yyyyMMdd")
-                    strPos = Mid(strLinea, 17, 2)
-                    strCta = Mid(strLinea, 21, 6)
-                    strNot = Mid(strLinea, 27, 1)
-                    strQty = Mid(strLinea, 29, 1)
-                    ' A "." in column 66 marks a decimal quantity in columns 61-68. Otherwise the
-                    ' quantity is the single character in column 29. Unparsable values become 0.
-                    If Mid(strLinea, 66, 1) = "." Then
+        Try
+            For intI = 0 To davCdx.Count - 1
+                PBar1.PerformStep()
+                grdCdx.CurrentRowIndex = intI
+                Try
+                    strLinea = davCdx.Item(grdCdx.CurrentRowIndex).Item("aLin")
+                Catch ex As Exception
+                    strLinea = ""
+                End Try
+                strPlu = Mid(strLinea, 31, 5)
+                Leer_NolPLu()
+                ' A line whose PLU starts with mPluCms opens a pair. Only the next non-commission line
+                ' closes it, because bolCms is cleared after that single line.
+                If Mid(strLinea, 31, 2) = mPluCms Then
+                    ' With "V" in column 30 the line does not open a pair, but the X fields below are
+                    ' still taken from it, with decCan and decImp left from an earlier line.
+                    If Not Mid(strLinea, 30, 1) = "V" Then
+                        bolCms = True
+                        strPlu1 = Mid(strLinea, 31, 5)
+                        strPlu = strPlu1
+                        Leer_NolPLu()
+                        decCms = decPreTem
+                        strNoc1 = strNocPlu
+                        strNol1 = strnolPlu
+                        strNoc = Mid(strLinea, 37, 8)
+                        strHor = Mid(strLinea, 5, 4)
+                        strFec = Mid(strLinea, 10, 6)
+                        ' strFec is month (1-2), day (3-4) and two-digit year (5-6). The century comes
+                        ' from the first two characters of modAno.
+                        datFec = DateSerial(CInt(Mid(modAno, 1, 2) & Mid(strFec, 5, 2)), CInt(Mid(strFec, 1, 2)), CInt(Mid(strFec, 3, 2)))
+                        strFecG = Format(datFec.Date, "yyyyMMdd")
+                        strPos = Mid(strLinea, 17, 2)
+                        strCta = Mid(strLinea, 21, 6)
+                        strNot = Mid(strLinea, 27, 1)
+                        strQty = Mid(strLinea, 29, 1)
+                        ' A "." in column 66 marks a decimal quantity in columns 61-68. Otherwise the
+                        ' quantity is the single character in column 29. Unparsable values become 0.
+                        If Mid(strLinea, 66, 1) = "." Then
+                            Try
+                                decCan = CType(Mid(strLinea, 61, 8), Decimal)
+                            Catch ex As Exception
+                                decCan = 0
+                            End Try
+                        Else
+                            Try
+                                decCan = CType(strQty, Decimal)
+                            Catch ex As Exception
+                                decCan = 0
+                            End Try
+                        End If
                         Try
-                            decCan = CType(Mid(strLinea, 61, 8), Decimal)
+                            decImp = CType(Mid(strLinea, 70, 8), Decimal)
                         Catch ex As Exception
-                            decCan = 0
-                        End Try
-                    Else
-                        Try
-                            decCan = CType(strQty, Decimal)
-                        Catch ex As Exception
-                            decCan = 0
+                            decImp = 0
                         End Try
                     End If
-                    Try
-                        decImp = CType(Mid(strLinea, 70, 8), Decimal)
-                    Catch ex As Exception
-                        decImp = 0
-                    End Try
-                End If
-                strRegiX = Mid(strLinea, 16, 1) & Mid(strLinea, 1, 4)
-                strPluX = Mid(strLinea, 31, 5)
-                strPosX = Mid(strLinea, 17, 2)
-                strCtaX = Mid(strLinea, 21, 6)
-                strMroX = Mid(strLinea, 91, 4)
-                strNumEmp = strMroX
-                Leer_NomEmp2()
-                strNomcMroX = strNomEmpC
-                strnomlMroX = strNomEmpL
-                strHorX = Mid(strLinea, 5, 4)
-                strFecX = Mid(strLinea, 10, 6)
-                strNomcPluX = strNocPlu
-                strnomlPluX = strnolPlu
-                decCanX = decCan
-                decImpX = decImp
-                ' The long employee name is preferred; the short name is used only when the long
-                ' one is empty.
-                If Len(strnomlMroX) = 0 Then
-                    strNomEmpX = strNomcMroX
+                    strRegiX = Mid(strLinea, 16, 1) & Mid(strLinea, 1, 4)
+                    strPluX = Mid(strLinea, 31, 5)
+                    strPosX = Mid(strLinea, 17, 2)
+                    strCtaX = Mid(strLinea, 21, 6)
+                    strMroX = Mid(strLinea, 91, 4)
+                    strNumEmp = strMroX
+                    Leer_NomEmp2()
+                    strNomcMroX = strNomEmpC
+                    strnomlMroX = strNomEmpL
+                    strHorX = Mid(strLinea, 5, 4)
+                    strFecX = Mid(strLinea, 10, 6)
+                    strNomcPluX = strNocPlu
+                    strnomlPluX = strnolPlu
+                    decCanX = decCan
+                    decImpX = decImp
+                    ' The long employee name is preferred; the short name is used only when the long
+                    ' one is empty.
+                    If Len(strnomlMroX) = 0 Then
+                        strNomEmpX = strNomcMroX
+                    Else
+                        strNomEmpX = strnomlMroX
+                    End If
                 Else
-                    strNomEmpX = strnomlMroX
+                    If bolCms Then
+                        strPlu2 = Mid(strLinea, 31, 5)
+                        strPlu = strPlu2
+                        ' Only categories mCatCms1 and mCatCms2 are recorded. Any other following item
+                        ' with a positive amount goes to the text file and sets bolErrorCms, so the
+                        ' file is shown afterwards.
+                        Select Case Mid(strPlu, 1, 2)
+                            Case mCatCms1, mCatCms2
+                                Leer_NolPLu()
+                                strNoc2 = strNocPlu
+                                strNol2 = strnolPlu
+                                Grabar_Cms()
+                            Case Else
+                                If decImpX > 0 Then
+                                    Crear_ArchivoTxt2()
+                                    bolErrorCms = True
+                                End If
+                        End Select
+                        bolCms = False
+                    End If
                 End If
-            Else
-                If bolCms Then
-                    strPlu2 = Mid(strLinea, 31, 5)
-                    strPlu = strPlu2
-                    ' Only categories mCatCms1 and mCatCms2 are recorded. Any other following item
-                    ' with a positive amount goes to the text file and sets bolErrorCms, so the
-                    ' file is shown afterwards.
-                    Select Case Mid(strPlu, 1, 2)
-                        Case mCatCms1, mCatCms2
-                            Leer_NolPLu()
-                            strNoc2 = strNocPlu
-                            strNol2 = strnolPlu
-                            Grabar_Cms()
-                        Case Else
-                            If decImpX > 0 Then
-                                Crear_ArchivoTxt2()
-                                bolErrorCms = True
-                            End If
-                    End Select
-                    bolCms = False
-                End If
-            End If
-        Next
-        FileClose(2)
-        PBar1.Visible = False
-        cnnBDCat.Close()
-        cnnBDCat.Dispose()
-        cnnBDAvt.Close()
-        cnnBDAvt.Dispose()
-        cnnBDEmp.Close()
-        cnnBDEmp.Dispose()
+            Next
+        Finally
+            FileClose(2)
+            PBar1.Visible = False
+            cnnBDCat.Close()
+            cnnBDCat.Dispose()
+            cnnBDAvt.Close()
+            cnnBDAvt.Dispose()
+            cnnBDEmp.Close()
+            cnnBDEmp.Dispose()
+        End Try
     End Sub
 #End Region
 

@@ -65,7 +65,7 @@ Partial Public Class Form1
             strLinea2 = strLinea2 & strHorX.Trim & StrDup(4 - Len(strHorX.Trim), " ") & "  "
             strLinea2 = strLinea2 & strCtaX.Trim & StrDup(6 - Len(strCtaX.Trim), " ") & "  "
             strLinea2 = strLinea2 & StrDup(5 - Len(strPluX.Trim), " ") & strPluX.Trim & "  "
-            strLinea2 = strLinea2 & strnomlPluX.Trim & StrDup(24 - Len(strnomlPluX.Trim), " ") & "  "
+            strLinea2 = strLinea2 & LSet(strnomlPluX.Trim, 24) & "  "
             '
             strCanX = Format(decCanX, "##0.00").ToString
             strCanX = StrDup(8 - Len(strCanX.Trim), " ") & strCanX.Trim & "  "
@@ -75,7 +75,7 @@ Partial Public Class Form1
             strLinea2 = strLinea2 & strImpX & "  "
 
             strLinea2 = strLinea2 & StrDup(4 - Len(strMroX.Trim), "0") & strMroX.Trim & "  "
-            strLinea2 = strLinea2 & strNomEmpX.Trim & StrDup(30 - Len(strNomEmpX.Trim), " ")
+            strLinea2 = strLinea2 & LSet(strNomEmpX.Trim, 30)
 
             Try
                 Print(2, strLinea2)
@@ -146,85 +146,88 @@ Partial Public Class Form1
         Call Parametros_ProgressBar()
         '
 
-        For intI = 1 To davCdx.Count - 1
-            PBar1.PerformStep()
-            'SI QUIERO DESPLEGAR EL grdCdx
-            grdCdx.CurrentRowIndex = intI ' 
+        Try
+            For intI = 0 To davCdx.Count - 1
+                PBar1.PerformStep()
+                'SI QUIERO DESPLEGAR EL grdCdx
+                grdCdx.CurrentRowIndex = intI ' 
 
-            Try
-                strLinea = davCdx(grdCdx.CurrentRowIndex).Item("aLin")
-            Catch ex As Exception
-                strLinea = ""
-            End Try
-
-            If Mid(strLinea, 30, 1) = "V" Then Continue For
-            If Mid(strLinea, 9, 1) <> "1" Then Continue For
-
-
-            '
-            'Ordenar los datos.
-            strPlu1 = Mid(strLinea, 31, 5)
-            strPlu = strPlu1
-            Call Leer_NolPLu()
-            decCms = decPreTem
-            strNoc1 = strNocPlu     '1029
-            strNol1 = strnolPlu     'ROMPOPE 1 LT
-            strNoc = Mid(strLinea, 37, 8)   '' DIVERSOS
-            strHor = Mid(strLinea, 5, 4)
-            strFec = Mid(strLinea, 10, 6)
-            datFec = DateSerial(Mid(modAno, 1, 2) & Mid(strFec, 5, 2), _
-                    Mid(strFec, 1, 2), Mid(strFec, 3, 2))
-            strFecG = Format(datFec.Date, "yyyyMMdd")
-            strPos = Mid(strLinea, 17, 2)
-            ''Otras cosas.
-            strCta = Mid(strLinea, 21, 6)
-            strNot = Mid(strLinea, 27, 1)
-            strQty = Mid(strLinea, 29, 1)
-            If Mid(strLinea, 66, 1) = "." Then
                 Try
-                    decCan = Mid(strLinea, 61, 8)
-                Catch ex1 As Exception
-                    decCan = 0
+                    strLinea = davCdx(grdCdx.CurrentRowIndex).Item("aLin")
+                Catch ex As Exception
+                    strLinea = ""
                 End Try
-            Else
+
+                If Mid(strLinea, 30, 1) = "V" Then Continue For
+                If Mid(strLinea, 9, 1) <> "1" Then Continue For
+
+
+                '
+                'Ordenar los datos.
+                strPlu1 = Mid(strLinea, 31, 5)
+                strPlu = strPlu1
+                Call Leer_NolPLu()
+                decCms = decPreTem
+                strNoc1 = strNocPlu     '1029
+                strNol1 = strnolPlu     'ROMPOPE 1 LT
+                strNoc = Mid(strLinea, 37, 8)   '' DIVERSOS
+                strHor = Mid(strLinea, 5, 4)
+                strFec = Mid(strLinea, 10, 6)
+                datFec = DateSerial(Mid(modAno, 1, 2) & Mid(strFec, 5, 2), _
+                        Mid(strFec, 1, 2), Mid(strFec, 3, 2))
+                strFecG = Format(datFec.Date, "yyyyMMdd")
+                strPos = Mid(strLinea, 17, 2)
+                ''Otras cosas.
+                strCta = Mid(strLinea, 21, 6)
+                strNot = Mid(strLinea, 27, 1)
+                strQty = Mid(strLinea, 29, 1)
+                If Mid(strLinea, 66, 1) = "." Then
+                    Try
+                        decCan = Mid(strLinea, 61, 8)
+                    Catch ex1 As Exception
+                        decCan = 0
+                    End Try
+                Else
+                    Try
+                        decCan = strQty
+                    Catch ex1 As Exception
+                        decCan = 0
+                    End Try
+                End If
                 Try
-                    decCan = strQty
-                Catch ex1 As Exception
-                    decCan = 0
+                    decImp = Mid(strLinea, 70, 8)
+                Catch ex As Exception
+                    decImp = 0
                 End Try
-            End If
-            Try
-                decImp = Mid(strLinea, 70, 8)
-            Catch ex As Exception
-                decImp = 0
-            End Try
 
-            If strTip = "1" Then
-                decBon = decImp
-            Else
-                decBon = 0
-            End If
+                If strTip = "1" Then
+                    decBon = decImp
+                Else
+                    decBon = 0
+                End If
 
-            strPlu2 = Mid(strLinea, 91, 4)
-            strPlu = strPlu2
-            strNumEmp = strPlu
-            Call Leer_NomEmp2()
-            strNoc2 = strNomEmpC
-            strNol2 = strNomEmpL
-            strPtr = Mid(strLinea, 117, 5)
+                strPlu2 = Mid(strLinea, 91, 4)
+                strPlu = strPlu2
+                strNumEmp = strPlu
+                Call Leer_NomEmp2()
+                strNoc2 = strNomEmpC
+                strNol2 = strNomEmpL
+                strPtr = Mid(strLinea, 117, 5)
 
 
-            Call Grabar_CmsMro()
+                Call Grabar_CmsMro()
 
-        Next intI
+            Next intI
 
-        PBar1.Visible = False
-        cnnBDCat.Close()
-        cnnBDCat.Dispose()
-        cnnBDAvt.Close()
-        cnnBDAvt.Dispose()
-        cnnBDEmp.Close()
-        cnnBDEmp.Dispose()
+        Finally
+            PBar1.Visible = False
+            cnnBDCat.Close()
+            cnnBDCat.Dispose()
+            cnnBDAvt.Close()
+            cnnBDAvt.Dispose()
+            cnnBDEmp.Close()
+            cnnBDEmp.Dispose()
+        End Try
 
     End Sub
 

@@ -143,44 +143,47 @@ Partial Public Class Form1
         cnnBDAvt.ConnectionString = modstrcnnBDAvt
         cnnBDAvt.Open()
 
-        While Not EOF(1)
+        Try
+            While Not EOF(1)
 
-            FileGet(1, strRegistro)
-            If strRegistro.Substring(0, 2) = "19" Then     'AV000192002990    NOMBRE DE EMPLEADO
-                ' Substring is zero-based and throws if the record is shorter than 58 characters
-                ' (46 + 12), which ends the whole loop. Fields: key at 2–5, long name at 22–45,
-                ' short name at 46–57.
-                strRcd = strRegistro.Substring(18, 4).ToString
-                If strRcd = "0002" Then
-                    strNum = strRegistro.Substring(2, 4).ToString
-                    strNol = strRegistro.Substring(22, 24).ToString
-                    strNol = EliminaComillas(strNol)
-                    strNoc = strRegistro.Substring(46, 12).ToString
-                    strNoc = EliminaComillas(strNoc)
+                FileGet(1, strRegistro)
+                If strRegistro.Substring(0, 2) = "19" Then     'AV000192002990    NOMBRE DE EMPLEADO
+                    ' Substring is zero-based and throws if the record is shorter than 58 characters
+                    ' (46 + 12), which ends the whole loop. Fields: key at 2–5, long name at 22–45,
+                    ' short name at 46–57.
+                    strRcd = strRegistro.Substring(18, 4).ToString
+                    If strRcd = "0002" Then
+                        strNum = strRegistro.Substring(2, 4).ToString
+                        strNol = strRegistro.Substring(22, 24).ToString
+                        strNol = EliminaComillas(strNol)
+                        strNoc = strRegistro.Substring(46, 12).ToString
+                        strNoc = EliminaComillas(strNoc)
 
-                    strAut = "0"
+                        strAut = "0"
 
-                    If Len(strNol.Trim) = 0 Then strNol = ""
-                    If Len(strNoc.Trim) = 0 Then strNoc = ""
+                        If Len(strNol.Trim) = 0 Then strNol = ""
+                        If Len(strNoc.Trim) = 0 Then strNoc = ""
 
-                    strCve = strNum
-                    strStaCat = "1"
-                    Leer_Emp()
-                    ' This is a string comparison, so it accepts any four characters that sort
-                    ' between "0001" and "9999" under the project's Option Compare setting.
-                    ' Leer_Emp has already run by this point, even for keys outside the range.
-                    If strCve >= "0001" And strCve <= "9999" Then
-                        Grabar_Emp()
-                        intK += 1
+                        strCve = strNum
+                        strStaCat = "1"
+                        Leer_Emp()
+                        ' This is a string comparison, so it accepts any four characters that sort
+                        ' between "0001" and "9999" under the project's Option Compare setting.
+                        ' Leer_Emp has already run by this point, even for keys outside the range.
+                        If strCve >= "0001" And strCve <= "9999" Then
+                            Grabar_Emp()
+                            intK += 1
+                        End If
                     End If
                 End If
-            End If
-        End While
-        cnnBDEmp.Close()
-        cnnBDEmp.Dispose()
-        cnnBDAvt.Close()
-        cnnBDAvt.Dispose()
-        FileClose(1)
+            End While
+        Finally
+            cnnBDEmp.Close()
+            cnnBDEmp.Dispose()
+            cnnBDAvt.Close()
+            cnnBDAvt.Dispose()
+            FileClose(1)
+        End Try
 
     End Sub
 
@@ -218,7 +221,7 @@ Partial Public Class Form1
             dapEmp.Dispose()
             ' The reader must be closed before Grabar_Emp runs another command on cnnBDEmp, since
             ' a SqlConnection allows only one open reader unless MARS is enabled.
-            darEmp.Close()
+            If Not darEmp Is Nothing Then darEmp.Close()
         End Try
 
     End Sub
@@ -260,7 +263,7 @@ Partial Public Class Form1
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            If Not darEmp Is Nothing Then darEmp.Close()
             cnnBDEmp.Close()
             cnnBDEmp.Dispose()
         End Try
@@ -304,7 +307,7 @@ Partial Public Class Form1
         Finally
             cmdEmp.Dispose()
             dapEmp.Dispose()
-            darEmp.Close()
+            If Not darEmp Is Nothing Then darEmp.Close()
         End Try
 
     End Sub
@@ -369,40 +372,43 @@ Partial Public Class Form1
         cnnBDAvt.ConnectionString = modstrcnnBDAvt
         cnnBDAvt.Open()
 
-        While Not EOF(1)
+        Try
+            While Not EOF(1)
 
-            FileGet(1, strRegistro)
-            If strRegistro.Substring(0, 2) = "19" Then     'AV000192002990    NOMBRE DE EMPLEADO
-                strRcd = strRegistro.Substring(18, 4).ToString
-                If strRcd = "0002" Then
-                    strNum = strRegistro.Substring(2, 4).ToString
-                    strNol = strRegistro.Substring(22, 24).ToString
-                    strNol = EliminaComillas(strNol)
-                    strNoc = strRegistro.Substring(46, 12).ToString
-                    strNoc = EliminaComillas(strNoc)
+                FileGet(1, strRegistro)
+                If strRegistro.Substring(0, 2) = "19" Then     'AV000192002990    NOMBRE DE EMPLEADO
+                    strRcd = strRegistro.Substring(18, 4).ToString
+                    If strRcd = "0002" Then
+                        strNum = strRegistro.Substring(2, 4).ToString
+                        strNol = strRegistro.Substring(22, 24).ToString
+                        strNol = EliminaComillas(strNol)
+                        strNoc = strRegistro.Substring(46, 12).ToString
+                        strNoc = EliminaComillas(strNoc)
 
-                    strAut = "0"
+                        strAut = "0"
 
-                    If Len(strNol.Trim) = 0 Then strNol = ""
-                    If Len(strNoc.Trim) = 0 Then strNoc = ""
+                        If Len(strNol.Trim) = 0 Then strNol = ""
+                        If Len(strNoc.Trim) = 0 Then strNoc = ""
 
-                    strCve = strNum
-                    ' This path differs from Alta_Empleados only in the mode: "0" writes names to
-                    ' AvtEmp, while "1" there records keys in AvtEmpX.
-                    strStaCat = "0"
-                    Leer_Emp()
-                    If strCve >= "0001" And strCve <= "9999" Then
-                        Grabar_Emp()
-                        intK += 1
+                        strCve = strNum
+                        ' This path differs from Alta_Empleados only in the mode: "0" writes names to
+                        ' AvtEmp, while "1" there records keys in AvtEmpX.
+                        strStaCat = "0"
+                        Leer_Emp()
+                        If strCve >= "0001" And strCve <= "9999" Then
+                            Grabar_Emp()
+                            intK += 1
+                        End If
                     End If
                 End If
-            End If
-        End While
-        cnnBDEmp.Close()
-        cnnBDEmp.Dispose()
-        cnnBDAvt.Close()
-        cnnBDAvt.Dispose()
-        FileClose(1)
+            End While
+        Finally
+            cnnBDEmp.Close()
+            cnnBDEmp.Dispose()
+            cnnBDAvt.Close()
+            cnnBDAvt.Dispose()
+            FileClose(1)
+        End Try
 
     End Sub
 
@@ -489,7 +495,7 @@ Partial Public Class Form1
         Finally
             cmdCli.Dispose()
             dapCli.Dispose()
-            darCli.Close()
+            If Not darCli Is Nothing Then darCli.Close()
         End Try
 
     End Sub
@@ -519,6 +525,7 @@ Partial Public Class Form1
                 Actualiza_datos2()
             End If
         Catch ex2 As Exception
+            MessageBox.Show(ex2.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             dapCli.Dispose()
         End Try

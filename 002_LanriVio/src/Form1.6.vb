@@ -518,7 +518,7 @@ Partial Public Class Form1
         Finally
             dapCat.Dispose()
             dasCat.Dispose()
-            darCat.Close()
+            If Not darCat Is Nothing Then darCat.Close()
         End Try
     End Sub
 End Class

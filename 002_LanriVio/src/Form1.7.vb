@@ -85,7 +85,7 @@ Partial Public Class Form1
 
     Private Sub Reg_CtaAbi()
         Exhibe_Ctas()
-        If davCta.Count > 0 Then
+        If Not davCta Is Nothing AndAlso davCta.Count > 0 Then
             intMax = davCta.Count
             Parametros_ProgressBar()
             For intI = 0 To davCta.Count - 1
@@ -135,7 +135,7 @@ Partial Public Class Form1
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             dapCta.Dispose()
-            dasCta.Dispose()
+            If Not dasCta Is Nothing Then dasCta.Dispose()
             cnnBDAvt.Close()
             cnnBDAvt.Dispose()
         End Try
@@ -348,7 +348,7 @@ Partial Public Class Form1
         Finally
             dapCat.Dispose()
             dasCat.Dispose()
-            darCat.Close()
+            If Not darCat Is Nothing Then darCat.Close()
         End Try
     End Sub
 
@@ -445,23 +445,26 @@ Partial Public Class Form1
                 cnnBDAju.Open()
                 intMax = davCdx.Count
                 Parametros_ProgressBar()
-                For intI = 0 To davCdx.Count - 1
-                    PBar1.PerformStep()
-                    grdCdx.CurrentRowIndex = intI
-                    strNumEmp = davCdx(grdCdx.CurrentRowIndex).Item("aPlu2")
-                    Try
-                        decImp = davCdx(grdCdx.CurrentRowIndex).Item("aBon")
-                    Catch ex As Exception
-                        decImp = 0
-                    End Try
-                    ' 26/04/05 Actualizar_ComisionesPorMesero
-                    Actualizar_ComisionesPorMesero()
-                Next
-                PBar1.Visible = False
-                cnnBDAvt.Close()
-                cnnBDAvt.Dispose()
-                cnnBDAju.Close()
-                cnnBDAju.Dispose()
+                Try
+                    For intI = 0 To davCdx.Count - 1
+                        PBar1.PerformStep()
+                        grdCdx.CurrentRowIndex = intI
+                        strNumEmp = davCdx(grdCdx.CurrentRowIndex).Item("aPlu2")
+                        Try
+                            decImp = davCdx(grdCdx.CurrentRowIndex).Item("aBon")
+                        Catch ex As Exception
+                            decImp = 0
+                        End Try
+                        ' 26/04/05 Actualizar_ComisionesPorMesero
+                        Actualizar_ComisionesPorMesero()
+                    Next
+                Finally
+                    PBar1.Visible = False
+                    cnnBDAvt.Close()
+                    cnnBDAvt.Dispose()
+                    cnnBDAju.Close()
+                    cnnBDAju.Dispose()
+                End Try
             End If
         End If
     End Sub

@@ -156,80 +156,83 @@ Partial Public Class Form1
         intMax = intLin
         Parametros_ProgressBar()
         FileOpen(4, strPathPos & "\" & strOrder1, OpenMode.Input)
-        While Not EOF(4)
-            PBar1.PerformStep()
-            strLinea = LineInput(4)
-            strRcd = Mid(strLinea, 16, 1) & Mid(strLinea, 1, 4)
-            Grabar_Or1()
+        Try
+            While Not EOF(4)
+                PBar1.PerformStep()
+                strLinea = LineInput(4)
+                strRcd = Mid(strLinea, 16, 1) & Mid(strLinea, 1, 4)
+                Grabar_Or1()
 
-            strHor = Mid(strLinea, 5, 4)
-            strPos = Mid(strLinea, 17, 2)
-            strCta = Mid(strLinea, 21, 6)
-            strNot = Mid(strLinea, 27, 1)
-            strMea = Mid(strLinea, 91, 4)
-            strMeo = Mid(strLinea, 95, 4)
-            strCt2 = Mid(strLinea, 103, 6)
-            strPtr = Mid(strLinea, 117, 5)
-            strStaTrf = Mid(strLinea, 122, 1)
-            strLoc = modLoc
-            decImp = Val(Mid(strLinea, 70, 8))
+                strHor = Mid(strLinea, 5, 4)
+                strPos = Mid(strLinea, 17, 2)
+                strCta = Mid(strLinea, 21, 6)
+                strNot = Mid(strLinea, 27, 1)
+                strMea = Mid(strLinea, 91, 4)
+                strMeo = Mid(strLinea, 95, 4)
+                strCt2 = Mid(strLinea, 103, 6)
+                strPtr = Mid(strLinea, 117, 5)
+                strStaTrf = Mid(strLinea, 122, 1)
+                strLoc = modLoc
+                decImp = Val(Mid(strLinea, 70, 8))
 
-            Select Case Mid(strLinea, 9, 1)
-                Case "1" ' Plus
-                    strFecG = Fecha_Venta(Mid(strLinea, 10, 6))
-                    strQty = Mid(strLinea, 29, 1)
-                    strVod = Mid(strLinea, 30, 1)
-                    strPlu = Mid(strLinea, 31, 5)
-                    strNoc = Mid(strLinea, 37, 8)
-                    If Mid(strLinea, 66, 1) = "." Then
-                        decCan = Val(Mid(strLinea, 61, 8))
-                    Else
-                        decCan = Val(strQty)
-                    End If
-                    strSpl = Mid(strLinea, 123, 1)
-                    strGer = Mid(strLinea, 124, 4)
-                    strGtecanc = Mid(strLinea, 128, 4)
-                    decDes = Val(Mid(strLinea, 132, 8))
-                    decPro = Val(Mid(strLinea, 140, 8))
-                    Leer_NolPLu()
-                    Grabar_Registro()
-                    If strSpl = "S" Then
-                        Grabar_PluSpl()
-                    End If
-                Case "0" ' Cuentas
-                    strFecG = Fecha_Venta(Mid(strLinea, 10, 6))
-                    strCla = Mid(strLinea, 28, 1)
-                    strNma = Mid(strLinea, 30, 6)
-                    intPer = Val(Mid(strLinea, 37, 2))
-                    strCli = Mid(strLinea, 40, 5)
-                    strPen = Mid(strLinea, 46, 1)
-                    strCaj = Mid(strLinea, 47, 4)
-                    strFol = Mid(strLinea, 51, 8)
-                    strHco = Mid(strLinea, 61, 4)
-                    strMet = strMeo
-                    strTrf = strStaTrf
-                    decCar = decImp
-                    decIva = Val(Mid(strLinea, 123, 8))
-                    decCob = Val(Mid(strLinea, 131, 8))
-                    decCam = Val(Mid(strLinea, 139, 8))
-                    Grabar_Plu0()
-                    If strStaTrf = "A" Then
-                        Grabar_Plu0t()
-                    End If
-                Case "2" ' Entradas y salidas
-                    strNum = strMea
-                    strHen = strHor
-                    strFenG = Fecha_Venta(Mid(strLinea, 10, 6))
-                    strHsa = Mid(strLinea, 21, 4)
-                    strFsaG = Fecha_Venta(Mid(strLinea, 25, 6))
-                    strHtr = Mid(strLinea, 31, 5)
-                    strPue = Mid(strLinea, 37, 8)
-                    Grabar_Eys()
-            End Select
-        End While
-        FileClose(4)
-        cnnBDCat.Close()
-        cnnBDAvt.Close()
+                Select Case Mid(strLinea, 9, 1)
+                    Case "1" ' Plus
+                        strFecG = Fecha_Venta(Mid(strLinea, 10, 6))
+                        strQty = Mid(strLinea, 29, 1)
+                        strVod = Mid(strLinea, 30, 1)
+                        strPlu = Mid(strLinea, 31, 5)
+                        strNoc = Mid(strLinea, 37, 8)
+                        If Mid(strLinea, 66, 1) = "." Then
+                            decCan = Val(Mid(strLinea, 61, 8))
+                        Else
+                            decCan = Val(strQty)
+                        End If
+                        strSpl = Mid(strLinea, 123, 1)
+                        strGer = Mid(strLinea, 124, 4)
+                        strGtecanc = Mid(strLinea, 128, 4)
+                        decDes = Val(Mid(strLinea, 132, 8))
+                        decPro = Val(Mid(strLinea, 140, 8))
+                        Leer_NolPLu()
+                        Grabar_Registro()
+                        If strSpl = "S" Then
+                            Grabar_PluSpl()
+                        End If
+                    Case "0" ' Cuentas
+                        strFecG = Fecha_Venta(Mid(strLinea, 10, 6))
+                        strCla = Mid(strLinea, 28, 1)
+                        strNma = Mid(strLinea, 30, 6)
+                        intPer = Val(Mid(strLinea, 37, 2))
+                        strCli = Mid(strLinea, 40, 5)
+                        strPen = Mid(strLinea, 46, 1)
+                        strCaj = Mid(strLinea, 47, 4)
+                        strFol = Mid(strLinea, 51, 8)
+                        strHco = Mid(strLinea, 61, 4)
+                        strMet = strMeo
+                        strTrf = strStaTrf
+                        decCar = decImp
+                        decIva = Val(Mid(strLinea, 123, 8))
+                        decCob = Val(Mid(strLinea, 131, 8))
+                        decCam = Val(Mid(strLinea, 139, 8))
+                        Grabar_Plu0()
+                        If strStaTrf = "A" Then
+                            Grabar_Plu0t()
+                        End If
+                    Case "2" ' Entradas y salidas
+                        strNum = strMea
+                        strHen = strHor
+                        strFenG = Fecha_Venta(Mid(strLinea, 10, 6))
+                        strHsa = Mid(strLinea, 21, 4)
+                        strFsaG = Fecha_Venta(Mid(strLinea, 25, 6))
+                        strHtr = Mid(strLinea, 31, 5)
+                        strPue = Mid(strLinea, 37, 8)
+                        Grabar_Eys()
+                End Select
+            End While
+        Finally
+            FileClose(4)
+            cnnBDCat.Close()
+            cnnBDAvt.Close()
+        End Try
 
         Parametros_ProgressBar()
         Crear_AvtOrd()

@@ -66,6 +66,7 @@ Partial Public Class Form1
     Friend WithEvents btnPropTarj As System.Windows.Forms.Button
     Friend WithEvents grdCdx As System.Windows.Forms.DataGrid
     Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
+    Friend WithEvents DataGridTableStyle2 As System.Windows.Forms.DataGridTableStyle
     Friend WithEvents btnMroOrd As System.Windows.Forms.Button
     Friend WithEvents btnVtaCms As System.Windows.Forms.Button
     Friend WithEvents btnCms As System.Windows.Forms.Button

@@ -84,6 +84,26 @@ Public Class Form1Tests
     Directory.Delete(d, True)
   End Sub
 
+  ' The sale starts with the comisionista line (here with an amount) and its item: AvtOr1's row 0
+  ' earns both the comisionista's and the waiter's commission.
+  <Fact> Sub CommissionsCountTheSalesFirstLine()
+    Dim l As String() = Venta.Split(ChrW(10))
+    Dim cms As String = l(4).Substring(0, 69) & "   10.00" & l(4).Substring(77)
+    Dim d As String = Importar(String.Join(ChrW(10), {cms, l(5)}.Concat(l.Where(Function(x, i) i <> 4 And i <> 5))))
+    Assert.Equal(5D, CDec(Valor("SELECT AvtCms_Cms FROM AvtCms WHERE AvtCms_Pl1 = '88001' AND AvtCms_Pl2 = '20101'")))
+    Assert.Equal(1, CInt(Valor("SELECT COUNT(*) FROM AvtCmsMro WHERE AvtCmsMro_Pl1 = '88001'")))
+    Directory.Delete(d, True)
+  End Sub
+
+  ' A sale line whose date is not a date stops that import, and the next one still runs.
+  <Fact> Sub ImportAfterBadDateRuns()
+    Dim dir As String = Nothing
+    Dialogos(Sub() Assert.ThrowsAny(Of Exception)(Sub() dir = Importar(Venta.Replace("000212101031425", "0002121010314X5"))))
+    Dim d As String = Importar(Venta)
+    Assert.Equal(5D, CDec(Valor("SELECT AvtCms_Cms FROM AvtCms WHERE AvtCms_Pl1 = '88001' AND AvtCms_Pl2 = '20101'")))
+    Directory.Delete(d, True)
+  End Sub
+
   ' No order.que: the copy error is the only message, and the import reads no sale.
   <Fact> Sub ActualizarVentaWithoutSalesFileShowsCopyErrorOnly()
     Dim dir As String = Nothing
@@ -105,6 +125,9 @@ Public Class Form1Tests
     cnn.Close()
     Assert.Equal({"Error"}, titulos)
     Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM AvtOr1 WHERE AvtOr1_Rcd = 'Z9999'")))
+    ' A lookup whose reader never opened (the adjustment connection closed) shows its error too.
+    frm.GetType().GetField("strPtr", F).SetValue(frm, "A0001")
+    Assert.Equal({""}, Dialogos(Sub() frm.GetType().GetMethod("Leer_Ajuste", F).Invoke(frm, Nothing)))
   End Sub
 
 End Class
