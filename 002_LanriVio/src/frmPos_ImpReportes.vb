@@ -70,10 +70,9 @@ Public Class frmPos_ImpReportes
     Dim strFecVta As String
 
     ''' <summary>
-    ''' The handler's name does not match the form. Handles MyBase.Load is what wires it to the
-    ''' event. The report is built before the form first paints.
+    ''' The report is built before the form first paints.
     ''' </summary>
-    Private Sub frmCnt_ImpReportes_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPos_ImpReportes_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' PROCESSOR_ARCHITECTURE reports the bitness of the running process. A 32-bit process on
         ' 64-bit Windows reads "x86" and takes the else branch, where "programfiles" already
         ' points to the 32-bit folder. Either branch then yields the 32-bit Program Files folder.
@@ -90,7 +89,7 @@ Public Class frmPos_ImpReportes
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub frmCnt_ImpReportes_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmPos_ImpReportes_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
 
     End Sub
 
