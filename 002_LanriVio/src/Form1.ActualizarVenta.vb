@@ -437,7 +437,7 @@ Partial Public Class Form1
             Try
                 decImp = davCdx2.Item(grdCdx2.CurrentRowIndex).Item("aBon")
             Catch ex As Exception
-                decImp = CType(0, Decimal)
+                decImp = 0
             End Try
             Try
                 strPtr = davCdx2.Item(grdCdx2.CurrentRowIndex).Item("aPtr")
@@ -448,15 +448,15 @@ Partial Public Class Form1
                 ' The bonus is the commission less the configured discount percent, times aBon.
                 ' For example, decCms 10, mPluDescBono 20 and aBon 3 give 10 × 0.8 × 3 = 24. A
                 ' non-numeric mPluDescBono raises here and the bonus becomes 0.
-                decBon = CType(CType(decCms, Double) * (1 - (mPluDescBono / 100)) * CType(decImp, Double), Decimal)
+                decBon = decCms * (1 - (mPluDescBono / 100)) * decImp
             Catch ex As Exception
-                decBon = CType(0, Decimal)
+                decBon = 0
             End Try
 
             If mAju = "1" Then
                 Leer_Ajuste()
                 If bolAju Then
-                    decBon = CType(0, Decimal)
+                    decBon = 0
                 End If
             End If
             ' Only positive bonuses are written; a zero or negative result leaves the stored
@@ -560,7 +560,7 @@ Partial Public Class Form1
                         strFec = Mid(strLinea, 10, 6)
                         ' strFec is month (1-2), day (3-4) and two-digit year (5-6). The century comes
                         ' from the first two characters of modAno.
-                        datFec = DateSerial(CInt(Mid(modAno, 1, 2) & Mid(strFec, 5, 2)), CInt(Mid(strFec, 1, 2)), CInt(Mid(strFec, 3, 2)))
+                        datFec = DateSerial(Mid(modAno, 1, 2) & Mid(strFec, 5, 2), Mid(strFec, 1, 2), Mid(strFec, 3, 2))
                         strFecG = Format(datFec.Date, "yyyyMMdd")
                         strPos = Mid(strLinea, 17, 2)
                         strCta = Mid(strLinea, 21, 6)
@@ -570,19 +570,19 @@ Partial Public Class Form1
                         ' quantity is the single character in column 29. Unparsable values become 0.
                         If Mid(strLinea, 66, 1) = "." Then
                             Try
-                                decCan = CType(Mid(strLinea, 61, 8), Decimal)
+                                decCan = Mid(strLinea, 61, 8)
                             Catch ex As Exception
                                 decCan = 0
                             End Try
                         Else
                             Try
-                                decCan = CType(strQty, Decimal)
+                                decCan = strQty
                             Catch ex As Exception
                                 decCan = 0
                             End Try
                         End If
                         Try
-                            decImp = CType(Mid(strLinea, 70, 8), Decimal)
+                            decImp = Mid(strLinea, 70, 8)
                         Catch ex As Exception
                             decImp = 0
                         End Try

@@ -454,7 +454,7 @@ Partial Public Class Form1
                     Try
                         ' The key must convert to a positive integer. For example, "00042" gives
                         ' 42 and is imported, while "ABCDE" throws, becomes 0 and is skipped.
-                        intCve = CInt(strCve)
+                        intCve = strCve
                     Catch ex As Exception
                         intCve = 0
                     End Try

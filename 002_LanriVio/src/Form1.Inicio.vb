@@ -93,7 +93,7 @@ Partial Public Class Form1
     ''' MMDDYY as in the sales file, the century from modAno, to yyyyMMdd.
     ''' </summary>
     Private Function Fecha_Venta(ByVal strF As String) As String
-        Return Format(DateSerial(CInt(Mid(modAno, 1, 2) & Mid(strF, 5, 2)), CInt(Mid(strF, 1, 2)), CInt(Mid(strF, 3, 2))), "yyyyMMdd")
+        Return Format(DateSerial(Mid(modAno, 1, 2) & Mid(strF, 5, 2), Mid(strF, 1, 2), Mid(strF, 3, 2)), "yyyyMMdd")
     End Function
 
     ''' <summary>

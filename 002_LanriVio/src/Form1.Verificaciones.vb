@@ -180,7 +180,7 @@ Partial Public Class Form1
             Actualiza_datos()
         Else
             strAvt = "UPDATE avtCta SET AvtCta_Car = " & _
-            PreparaStr(CStr(decCarX)) & " WHERE AvtCta_Reg = " & PreparaStr(strRegX)
+            PreparaStr(decCarX) & " WHERE AvtCta_Reg = " & PreparaStr(strRegX)
             dapAvt.UpdateCommand = New SqlCommand(strAvt, cnnBDAvt)
             strDatos = strAvt
             Actualiza_datos()
@@ -195,7 +195,7 @@ Partial Public Class Form1
         ' Each of the four characters is read as its character code minus 48 and weighted by
         ' powers of 40. For example "0012" gives 0*64000 + 0*1600 + 1*40 + 2 = 42, then "000042".
         dblB10 = dblP1 * 1 + dblP2 * 40 + dblP3 * 1600 + dblP4 * 64000
-        strB10 = CStr(dblB10)
+        strB10 = dblB10
         ' The result is left-padded to six digits. A value of seven or more digits makes StrDup
         ' receive a negative count, which throws, and then strB10 becomes "".
         Try
