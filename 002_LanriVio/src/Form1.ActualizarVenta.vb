@@ -75,7 +75,7 @@ Partial Public Class Form1
     Dim decPreTem As Decimal
     Dim decBon As Decimal
 
-    Dim dec1 As Decimal
+    Dim decPrimero As Decimal
     Dim decCms1 As Decimal
     Dim decCms2 As Decimal
     Dim bolCms As Boolean
@@ -98,7 +98,7 @@ Partial Public Class Form1
     Dim strTxt As String
     Dim strPathArchTxt As String
 
-    Dim bol1 As Boolean
+    Dim bolPrimero As Boolean
     Dim strDirUti As String
 #End Region
 #Region "Declaraciones0"
@@ -404,15 +404,15 @@ Partial Public Class Form1
     End Sub
 #Region "Actualizar_ComisionesPorMesero"
     Private Sub Actualizar_ComisionesPorMesero()
-        ' bol1 must be set True before a batch. The first amount seen becomes the reference: later
-        ' equal amounts get decCms1, any other amount gets decCms2. For example, first 100 gives
-        ' decCms1, then 100 gives decCms1 and 80 gives decCms2.
-        If bol1 Then
-            dec1 = decImp
+        ' bolPrimero must be set True before a batch. The first amount seen becomes the reference:
+        ' later equal amounts get decCms1, any other amount gets decCms2. For example, first 100
+        ' gives decCms1, then 100 gives decCms1 and 80 gives decCms2.
+        If bolPrimero Then
+            decPrimero = decImp
             decCms = decCms1
-            bol1 = False
+            bolPrimero = False
         Else
-            If decImp = dec1 Then
+            If decImp = decPrimero Then
                 decCms = decCms1
             Else
                 decCms = decCms2
@@ -424,7 +424,7 @@ Partial Public Class Form1
 #Region "Actualizar_Bono"
     Private Sub Actualizar_Bono()
         ' This overwrites decImp with each row's aBon, so after the call decImp no longer holds
-        ' the sale amount that Actualizar_ComisionesPorMesero compared against dec1.
+        ' the sale amount that Actualizar_ComisionesPorMesero compared against decPrimero.
         strCdx2 = "SELECT * FROM vwCmsMro WHERE aPlu2 = " & PreparaStr(strNumEmp)
         Cargar_Grid2()
         For intJ = 0 To davCdx2.Count - 1

@@ -62,7 +62,7 @@ Partial Public Class Form1
     '****************************************************************************
     Dim strStaTrf As String
     Dim strMotCan As String
-    Dim bolExisteEys As Boolean
+    Dim bolExisteCat As Boolean
     Dim strCuarto As String
 
     '----------------------------------------------------------************
@@ -467,7 +467,7 @@ Partial Public Class Form1
         End Try
     End Sub
     Private Sub Leer_NolPLu()
-        bolExisteEys = False
+        bolExisteCat = False
         strnolPlu = ""
         strNocPlu = ""
         decPreTem = 0
@@ -510,7 +510,7 @@ Partial Public Class Form1
                     Catch ex As Exception
                         strDepto = ""
                     End Try
-                    bolExisteEys = True
+                    bolExisteCat = True
                 End If
             End If
         Catch ex As Exception

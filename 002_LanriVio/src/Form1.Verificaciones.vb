@@ -392,8 +392,8 @@ Partial Public Class Form1
         If mPluCmsMro <> "" Then
             Registrar_Comisiones_Mesero()
 
-            bol1 = True
-            dec1 = 0
+            bolPrimero = True
+            decPrimero = 0
             strCdx = "SELECT * FROM vwCmsMro2 ORDER BY aPre DESC "
             Cargar_Grid()
 
@@ -408,17 +408,17 @@ Partial Public Class Form1
                 Catch ex As Exception
                     decImp = 0
                 End Try
-                ' Rows come sorted by aPre descending. The first row's aBon is kept in dec1, and
-                ' every row whose aBon equals it earns decCms1. All other rows earn decCms2. For
+                ' Rows come sorted by aPre descending. The first row's aBon is kept in decPrimero,
+                ' and every row whose aBon equals it earns decCms1. All other rows earn decCms2. For
                 ' example, with decCms1 = 0.05 and decCms2 = 0.03, a first bonus of 1000 gives 50,
                 ' and a later 800 gives 24.
-                If bol1 Then
+                If bolPrimero Then
                     decBon = decCms1 * decImp
                     davCdx(grdCdx.CurrentRowIndex).Item("aCmsMro") = decBon
-                    dec1 = decImp
-                    bol1 = False
+                    decPrimero = decImp
+                    bolPrimero = False
                 Else
-                    If decImp = dec1 Then
+                    If decImp = decPrimero Then
                         decBon = decCms1 * decImp
                         davCdx(grdCdx.CurrentRowIndex).Item("aCmsMro") = decBon
                     Else
@@ -437,8 +437,8 @@ Partial Public Class Form1
 
             ' Si la tab 3 es 0 Fecha, graba en AvtAju
             If strTab3 = "0" Then
-                bol1 = True
-                dec1 = 0
+                bolPrimero = True
+                decPrimero = 0
                 cnnBDAvt.ConnectionString = modstrcnnBDAvt
                 cnnBDAvt.Open()
                 cnnBDAju.ConnectionString = modstrcnnBDAvt
